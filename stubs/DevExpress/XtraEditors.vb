@@ -13,19 +13,21 @@ Namespace DevExpress.XtraEditors
 
         Public ReadOnly Property Appearance As New AppearanceObject(Me)
 
+        Private help As Button
+
         ''' <summary>
         ''' With form skins on, the form draws its own caption buttons: a help button shows as a "?"
         ''' button at the top right (no X window manager draws one) and raises HelpButtonClicked.
         ''' </summary>
-        Protected Overrides Sub OnLoad(e As EventArgs)
-            If SkinManager.AllowFormSkins AndAlso HelpButton Then
-                Dim help As New Button With {.Text = "?", .Size = New Size(20, 20), .Anchor = AnchorStyles.Top Or AnchorStyles.Right}
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            MyBase.OnHandleCreated(e)
+            If help Is Nothing AndAlso SkinManager.AllowFormSkins AndAlso HelpButton Then
+                help = New Button With {.Text = "?", .Size = New Size(20, 20), .Anchor = AnchorStyles.Top Or AnchorStyles.Right}
                 help.Location = New Point(ClientSize.Width - help.Width, 0)
                 AddHandler help.Click, Sub() OnHelpButtonClicked(New CancelEventArgs)
                 Controls.Add(help)
                 help.BringToFront()
             End If
-            MyBase.OnLoad(e)
         End Sub
     End Class
 
