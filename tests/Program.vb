@@ -1,16 +1,44 @@
 Imports System.Reflection
 Imports YMDownloader.My
 
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+''' <summary>All tests share the one program in one collection, whose end stops the stand-in web sites.</summary>
+<CollectionDefinition("program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of WebSites)
+End Class
+
+Public Class WebSites
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopWebSites()
+    End Sub
+End Class
 
 ''' <summary>
 ''' Starts the program once, through its own entry point, on a UI thread of its own, and lets the
 ''' tests run code on that thread (where its default form instances live) and wait for it.
 ''' </summary>
 Friend Module Program
+    Friend ReadOnly Downloads As String = Path.Combine(Path.GetTempPath(), "ymdownloader-tests-" & Process.GetCurrentProcess().Id)
+    Friend ReadOnly Videos As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "videos")
+    Private web As Process
     Private ReadOnly MainForm As Form = Start()
 
+    ''' <summary>
+    ''' As the README's start command does: the stand-in web sites answer as the HTTP proxy and
+    ''' Mono loads the stand-in browser engine; downloads go to a folder of the test run's own.
+    ''' </summary>
     Private Function Start() As Form
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim port = CType(free.LocalEndpoint, Net.IPEndPoint).Port
+        free.Stop()
+        web = Process.Start(New ProcessStartInfo("mono", $"""{Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "web.exe")}"" {port} ""{Videos}""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        web.StandardOutput.ReadLine()
+        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & port)
+        Environment.SetEnvironmentVariable("MONO_BROWSER_ENGINE", "webkit")
+        Environment.SetEnvironmentVariable("XDG_DOWNLOAD_DIR", Downloads)
         Dim ui As New Thread(Sub() GetType(Form1).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}))
         ui.SetApartmentState(ApartmentState.STA)
         ui.IsBackground = True
@@ -26,6 +54,10 @@ Friend Module Program
         Loop
         Return main
     End Function
+
+    Friend Sub StopWebSites()
+        web.Kill()
+    End Sub
 
     Friend ReadOnly Property Forms As MyProject.MyForms
         Get
@@ -53,6 +85,20 @@ Friend Module Program
             Thread.Sleep(100)
         Loop
         Return True
+    End Function
+
+    ''' <summary>Puts a link on the clipboard and clicks the Url box, as a user pastes it.</summary>
+    Friend Sub Paste(link As String)
+        OnUi(Sub()
+                 Forms.Form1.TextEdit1.Text = ""
+                 Clipboard.SetText(link)
+             End Sub)
+        WaitFor(Function() Clipboard.GetText() = link)
+        Post(Sub() Forms.Form1.TextEdit1.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Forms.Form1.TextEdit1, {EventArgs.Empty}))
+    End Sub
+
+    Friend Function Downloaded(name As String) As Boolean
+        Return File.Exists(Path.Combine(Downloads, name))
     End Function
 
     ''' <summary>Waits for a message box, closes it and answers its text.</summary>
