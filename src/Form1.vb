@@ -86,6 +86,7 @@ Public Class Form1
                 Dim response = CType(request.GetResponse, HttpWebResponse)
                 Dim strReader = New System.IO.StreamReader(response.GetResponseStream())
                 Dim responseHTML As String = strReader.ReadToEnd()
+                response.Close()
                 ' The first split isolates the attributes of the title span up to its first ">".
                 ' The second split then reads the quoted title attribute from them.
                 Dim yt As String = GetBetween(responseHTML, "<span id=""eow-title""", ">")

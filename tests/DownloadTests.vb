@@ -20,6 +20,11 @@ Public Class DownloadTests
         Assert.True(WaitFor(Function() Forms.Form1.WebBrowser1.Document?.GetElementById("sf_url") IsNot Nothing))
         Paste(link)
         Assert.True(WaitFor(Function() Forms.Form1.RadioButton1.Enabled))
+        ' A job left before may keep its choice; the user's own click then makes a new one.
+        OnUi(Sub()
+                 Forms.Form1.RadioButton1.Checked = False
+                 Forms.Form1.RadioButton2.Checked = False
+             End Sub)
     End Sub
 
     ''' <summary>Video, then "Get Video Links", up to the formats window.</summary>
@@ -29,7 +34,10 @@ Public Class DownloadTests
                  Forms.Form1.RadioButton1.Checked = True
                  Forms.Form1.SimpleButton1.PerformClick()
              End Sub)
-        Assert.True(WaitFor(Function() Forms.XtraForm1.Visible AndAlso Forms.XtraForm1.ComboBoxEdit1.Items.Count > 0))
+        Assert.True(WaitFor(Function() Forms.XtraForm1.Visible))
+        ' The window manager may give the dialog no focus; a user's click on it activates it.
+        OnUi(Sub() GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.XtraForm1, {EventArgs.Empty}))
+        Assert.True(WaitFor(Function() Forms.XtraForm1.ComboBoxEdit1.Items.Count > 0))
     End Sub
 
     <Fact>

@@ -37,6 +37,7 @@ Namespace Mono.WebKit
         Implements IRemotingTypeInfo
 
         Private browser As Windows.Forms.WebBrowser
+        Private ui As Threading.SynchronizationContext
         Private current As Page
         Private lastTitle As String = ""
         Private ReadOnly handlers As New Dictionary(Of String, [Delegate])
@@ -92,12 +93,13 @@ Namespace Mono.WebKit
         End Sub
 
         ''' <summary>
-        ''' Finds the WebBrowser control from its handle, to post its loads to the UI thread and to
+        ''' Finds the WebBrowser control from its handle, and the UI thread to post its loads to, to
         ''' give it what Mono's WebBrowser lacks: DocumentTitleChanged, and a DocumentTitle that
         ''' answers inside DocumentCompleted (it does once Document has been read).
         ''' </summary>
         Private Function Load(handle As IntPtr) As Boolean
             browser = CType(Control.FromHandle(handle), Windows.Forms.WebBrowser)
+            ui = New WindowsFormsSynchronizationContext()
             AddHandler browser.DocumentCompleted, AddressOf Completed
             Return True
         End Function
@@ -112,7 +114,7 @@ Namespace Mono.WebKit
         ''' <summary>Starts a load at once; the page is fetched once the caller is done.</summary>
         Private Sub Go(url As String)
             Raise("LoadStarted", New LoadStartedEventArgs(url, ""))
-            browser.BeginInvoke(New Action(Sub() Fetch(url)))
+            ui.Post(Sub() Fetch(url), Nothing)
         End Sub
 
         Private Sub Fetch(url As String)
@@ -140,7 +142,7 @@ Namespace Mono.WebKit
             Dim refresh = page.Nodes.FirstOrDefault(Function(n) n.Tag = "meta" AndAlso n.Attributes.ContainsKey("http-equiv") AndAlso n.Attributes("http-equiv").ToLowerInvariant() = "refresh")
             If refresh IsNot Nothing Then
                 Dim target = Regex.Match(refresh.Attributes("content"), "url=(.+)", RegexOptions.IgnoreCase)
-                If target.Success Then browser.BeginInvoke(New Action(Sub() Go(Resolve(page, target.Groups(1).Value.Trim()))))
+                If target.Success Then ui.Post(Sub() Go(Resolve(page, target.Groups(1).Value.Trim())), Nothing)
             End If
         End Sub
 
