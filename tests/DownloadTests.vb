@@ -36,7 +36,7 @@ Public Class DownloadTests
              End Sub)
         Assert.True(WaitFor(Function() Forms.XtraForm1.Visible))
         ' The window manager may give the dialog no focus; a user's click on it activates it.
-        OnUi(Sub() GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.XtraForm1, {EventArgs.Empty}))
+        OnUi(Sub() Raise(Forms.XtraForm1, "OnActivated", EventArgs.Empty))
         Assert.True(WaitFor(Function() Forms.XtraForm1.ComboBoxEdit1.Items.Count > 0))
     End Sub
 

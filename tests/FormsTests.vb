@@ -1,11 +1,5 @@
-Imports System.Reflection
-
 <Collection("program")>
 Public Class FormsTests
-    Private Shared Sub Raise(control As Control, handler As String, e As EventArgs)
-        control.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {e})
-    End Sub
-
     <Fact>
     Public Sub J1_StartOpensMainWindowWithFormatsWindowHidden()
         Dim f = Forms

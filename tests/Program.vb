@@ -94,7 +94,12 @@ Friend Module Program
                  Clipboard.SetText(link)
              End Sub)
         WaitFor(Function() Clipboard.GetText() = link)
-        Post(Sub() Forms.Form1.TextEdit1.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Forms.Form1.TextEdit1, {EventArgs.Empty}))
+        Post(Sub() Raise(Forms.Form1.TextEdit1, "OnClick", EventArgs.Empty))
+    End Sub
+
+    ''' <summary>Raises a control's event through its protected On method, as Windows Forms does.</summary>
+    Friend Sub Raise(control As Control, method As String, e As EventArgs)
+        control.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {e})
     End Sub
 
     Friend Function Downloaded(name As String) As Boolean
