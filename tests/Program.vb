@@ -48,8 +48,8 @@ Friend Module Program
             Thread.Sleep(50)
         Loop
         Dim main = Application.OpenForms("Form1")
-        ' Form1 turns visible once its Load handlers have run.
-        Do Until CBool(main.Invoke(New Func(Of Boolean)(Function() main.Visible)))
+        ' Form1_Load creates XtraForm1; by then Form1 is built and is the default instance.
+        Do Until CBool(main.Invoke(New Func(Of Boolean)(Function() main.Visible AndAlso Application.OpenForms("XtraForm1") IsNot Nothing)))
             Thread.Sleep(50)
         Loop
         Return main
