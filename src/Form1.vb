@@ -169,6 +169,7 @@ Public Class Form1
                     lb.Items.Add(elem.GetAttribute("title"))
                 Next
                 li = "video format"
+                ListBox1.Items.Clear()
                 For Each item In lb.Items
                     If item.contains(li) Then
                         ListBox1.Items.Add(item)
@@ -259,9 +260,10 @@ Public Class Form1
 
                 Timer1.Stop()
 
-                ' The second form's list is rebuilt on each run, so earlier results do not pile up
-                ' there.
+                ' The lists are rebuilt on each run, so earlier results do not pile up there.
                 XtraForm1.ComboBox1.Items.Clear()
+                ComboBox1.Items.Clear()
+                ListBox2.Items.Clear()
 
                 Dim lm As New ListBox
 

@@ -101,7 +101,12 @@ Public Class DownloadTests
              End Sub)
         Assert.True(WaitFor(Function() Downloaded("Single Format Clip.mp4")))
         Assert.Equal(Sent("Ym5Single01", "360.mp4"), Bytes("Single Format Clip.mp4"))
-        OnUi(Sub() Assert.Equal(0, Forms.Form1.ListBox1.Items.Count))
+        ' The next video's formats are paired with its own titles, not with this page's one.
+        ListFormats()
+        OnUi(Sub()
+                 Assert.Equal("video format: 720 mp4", Forms.XtraForm1.ComboBoxEdit1.Items(0))
+                 Forms.XtraForm1.Close()
+             End Sub)
     End Sub
 
     <Fact>

@@ -101,7 +101,7 @@ Public Class Sites
 
     ''' <summary>
     ''' The link generator: its form on every page; submitted with a link, one download link a
-    ''' video stream, or with fewer than two a div that points at the video instead.
+    ''' video stream, and with fewer than two a div that points at the video as well.
     ''' </summary>
     Private Function LinkGenerator(link As String) As Reply
         Dim body = "<form action=""/"" method=""get""><input id=""sf_url"" name=""sf_url"" value=""""><button id=""sf_submit"" type=""submit"">Download</button></form>"
@@ -109,13 +109,12 @@ Public Class Sites
         If link IsNot Nothing AndAlso video Is Nothing Then body &= vbLf & "<p>No video found at that link.</p>"
         If video IsNot Nothing Then
             Dim streams = video.Streams.Where(Function(f) Path.GetExtension(f) <> ".mp3").ToList()
+            For Each stream In streams
+                body &= vbLf & "<a href=""" & Encode(video.MediaLink(stream)) & """ download=""" & Encode(video.Title & Path.GetExtension(stream)) &
+                    """ title=""video format: " & Path.GetFileNameWithoutExtension(stream) & """>" & Encode(stream) & "</a>"
+            Next
             If streams.Count < 2 Then
                 body &= vbLf & "<div class=""result"" data-hid=""" & Encode(link) & """></div>"
-            Else
-                For Each stream In streams
-                    body &= vbLf & "<a href=""" & Encode(video.MediaLink(stream)) & """ download=""" & Encode(video.Title & Path.GetExtension(stream)) &
-                        """ title=""video format: " & Path.GetFileNameWithoutExtension(stream) & """>" & Encode(stream) & "</a>"
-                Next
             End If
         End If
         Return Page("SaveFrom.net - online video downloader", body)
