@@ -746,10 +746,14 @@ Public Class Form1
 
         ' The action is chosen from the button caption, which the radio buttons set.
         If SimpleButton1.Text.Contains("Mp3") Then
-            WebBrowser2.Document.GetElementById("inputlink").SetAttribute("value", TextEdit1.Text)
-            WebBrowser2.Document.GetElementById("downbutt").InvokeMember("Click")
-            PictureEdit2.Visible = True
-            mp3.Start()
+            Try
+                WebBrowser2.Document.GetElementById("inputlink").SetAttribute("value", TextEdit1.Text)
+                WebBrowser2.Document.GetElementById("downbutt").InvokeMember("Click")
+                PictureEdit2.Visible = True
+                mp3.Start()
+            Catch ex As Exception
+                MsgBox(ex.Message)
+            End Try
 
         End If
         If SimpleButton1.Text.Contains("Video") Then

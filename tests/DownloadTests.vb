@@ -112,6 +112,13 @@ Public Class DownloadTests
     <Fact>
     Public Sub J8_ExtractMp3SavesTheSoundAndResetsTheMainWindow()
         PasteLoaded(Sample)
+        ' A converter page that failed to load gives a message, and the program goes on.
+        OnUi(Sub() Forms.Form1.WebBrowser2.Navigate("http://youtubemp3now.com/download/?lang=nl&id=NoSuchVideo"))
+        Assert.True(WaitFor(Function() Forms.Form1.WebBrowser2.DocumentTitle.StartsWith("HTTP")))
+        OnUi(Sub() Forms.Form1.RadioButton2.Checked = True)
+        Post(Sub() Forms.Form1.SimpleButton1.PerformClick())
+        Assert.NotNull(NextMessage())
+        OnUi(Sub() Forms.Form1.WebBrowser2.Navigate("http://youtubemp3now.com/nl/"))
         Assert.True(WaitFor(Function() Forms.Form1.WebBrowser2.Document?.GetElementById("downbutt") IsNot Nothing))
         OnUi(Sub()
                  Forms.Form1.RadioButton2.Checked = True
