@@ -198,7 +198,7 @@ Public Class Form1
                         Dim r = a.GetAttribute("data-hid").ToString()
 
                         If r.Contains("youtube.com") Then
-                            WebBrowser4.Navigate("http://youtubeinmp4.com/youtube.php?video=" + TextEdit1.Text)
+                            WebBrowser4.Navigate("http://youtubeinmp4.com/youtube.php?video=" + Uri.EscapeDataString(TextEdit1.Text))
                             Timer3.Start()
 
                             Exit Sub
@@ -766,7 +766,8 @@ Public Class Form1
                 SimpleButton1.Enabled = False
 
             Catch ex As Exception
-
+                PictureEdit2.Visible = False
+                MsgBox(ex.Message)
             End Try
 
 

@@ -1,12 +1,11 @@
 Imports System
 
 ''' <summary>
-''' Loads the conversion page for the link typed in the main window, appended to the query as
-''' entered.
+''' Loads the conversion page for the link typed in the main window, escaped into the query.
 ''' </summary>
 Public Class Form2
     Private Sub Form2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        WebBrowser1.Navigate("http://youtubeinmp4.com/youtube.php?video=" + Form1.TextEdit1.Text)
+        WebBrowser1.Navigate("http://youtubeinmp4.com/youtube.php?video=" + Uri.EscapeDataString(Form1.TextEdit1.Text))
 
     End Sub
 
@@ -22,6 +21,7 @@ Public Class Form2
                 End If
             Next
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class
