@@ -9,8 +9,8 @@ Imports System.ComponentModel
 
 
 Public Class Form1
-    Dim sty As Boolean = False
-    Dim lt As Boolean = False
+    Dim resultsLoaded As Boolean = False
+    Dim mp4PageLoaded As Boolean = False
     Dim daily As Boolean = False
 
     Shared Sub New()
@@ -30,7 +30,7 @@ Public Class Form1
     ''' example, "a &lt;b&gt;x&lt;/b&gt; &amp;quot;" with removeSpaces False becomes "a x " followed
     ''' by a double quote.
     ''' </summary>
-    Private Function removeExtras(ByVal s As String, Optional removeSpaces As Boolean = True)
+    Private Function removeExtras(ByVal s As String, Optional removeSpaces As Boolean = True) As String
         Dim NewS As String = s
 
         If s.Contains(" ") And removeSpaces Then
@@ -76,7 +76,7 @@ Public Class Form1
             ' clicking again with the same link shows the message.
             If My.Computer.Clipboard.GetText.Contains("youtube") _
                 AndAlso My.Computer.Clipboard.GetText.Contains("://") _
-                AndAlso Not TextEdit1.Text = My.Computer.Clipboard.GetText.ToString Then
+                AndAlso Not TextEdit1.Text = My.Computer.Clipboard.GetText Then
 
 
                 PictureEdit2.Visible = True
@@ -89,16 +89,16 @@ Public Class Form1
                 response.Close()
                 ' The first split isolates the attributes of the title span up to its first ">".
                 ' The second split then reads the quoted title attribute from them.
-                Dim yt As String = GetBetween(responseHTML, "<span id=""eow-title""", ">")
-                Dim y As String = GetBetween(yt, "title=""", """")
-                Dim t As String = GetBetween(responseHTML, "<p id=""eow-description"" >", "</p>")
+                Dim titleSpan As String = GetBetween(responseHTML, "<span id=""eow-title""", ">")
+                Dim title As String = GetBetween(titleSpan, "title=""", """")
+                Dim description As String = GetBetween(responseHTML, "<p id=""eow-description"" >", "</p>")
 
-                y = removeExtras(y, False)
-                t = removeExtras(t, False)
+                title = removeExtras(title, False)
+                description = removeExtras(description, False)
 
                 ' Setting this text raises LabelControl4_TextChanged, which copies TextEdit1 into
                 ' the hidden page. TextEdit1 must therefore be set before this line.
-                LabelControl4.Text = y
+                LabelControl4.Text = title
 
             Else
                 MsgBox("Make sure it's a valid YouTube Url", MsgBoxStyle.Critical, "Error20xC94551")
@@ -160,18 +160,15 @@ Public Class Form1
         If Not XtraForm1.Visible AndAlso Not LabelControl8.Text.Contains("Done") AndAlso Not TextEdit1.Text = "" Then
             Try
 
-                Dim lb As New ListBox
-                Dim lm As New ListBox
+                Dim titles As New ListBox
                 Dim elems = WebBrowser1.Document.All
 
-                Dim li As String
                 For Each elem As HtmlElement In elems
-                    lb.Items.Add(elem.GetAttribute("title"))
+                    titles.Items.Add(elem.GetAttribute("title"))
                 Next
-                li = "video format"
                 ListBox1.Items.Clear()
-                For Each item In lb.Items
-                    If item.contains(li) Then
+                For Each item In titles.Items
+                    If item.contains("video format") Then
                         ListBox1.Items.Add(item)
                     End If
                 Next
@@ -185,7 +182,7 @@ Public Class Form1
             If ListBox1.Items.Count >= 2 Then
                 Try
                     Timer1.Start()
-                    sty = True
+                    resultsLoaded = True
                 Catch ex As Exception
                 End Try
                 Exit Sub
@@ -195,7 +192,7 @@ Public Class Form1
                     ' WebBrowser4. Timer3 then waits for that page's title.
                     Dim elems = WebBrowser1.Document.GetElementsByTagName("div")
                     For Each a As HtmlElement In elems
-                        Dim r = a.GetAttribute("data-hid").ToString()
+                        Dim r = a.GetAttribute("data-hid")
 
                         If r.Contains("youtube.com") Then
                             WebBrowser4.Navigate("http://youtubeinmp4.com/youtube.php?video=" + Uri.EscapeDataString(TextEdit1.Text))
@@ -217,7 +214,7 @@ Public Class Form1
     Private Sub WebBrowser4_DocumentTitleChanged(sender As Object, e As EventArgs) Handles WebBrowser4.DocumentTitleChanged
         ' Timer3_Tick polls this flag every 500 ms before starting Recovery.
         If WebBrowser4.DocumentTitle.Contains("MP4") Then
-            lt = True
+            mp4PageLoaded = True
         End If
     End Sub
 
@@ -265,54 +262,41 @@ Public Class Form1
                 ComboBox1.Items.Clear()
                 ListBox2.Items.Clear()
 
-                Dim lm As New ListBox
+                Dim values As New ListBox
 
                 Dim elems = WebBrowser1.Document.All
-                Dim imp3 As String
 
 
                 For Each elem As HtmlElement In elems
-                    lm.Items.Add(elem.GetAttribute("download"))
+                    values.Items.Add(elem.GetAttribute("download"))
                 Next
 
-                imp3 = "3gp"
-
-                For Each items In lm.Items
+                For Each item In values.Items
                     ' Only download names with one of these extensions are kept, in page order.
-                    If items.contains(imp3) Or items.contains("mp4") Or items.contains("mp3") Or items.contains("webm") Or items.contains("flv") Then
-                        ComboBox1.Items.Add(items)
+                    If item.contains("3gp") Or item.contains("mp4") Or item.contains("mp3") Or item.contains("webm") Or item.contains("flv") Then
+                        ComboBox1.Items.Add(item)
                     End If
                 Next
 
                 Try
 
 
-                    Dim oo As New ListBox
-                    Dim eh = WebBrowser1.Document.All
-
-                    Dim li As String
-                    Dim li2 As String
-
-                    For Each e1 As HtmlElement In eh
+                    For Each elem As HtmlElement In WebBrowser1.Document.All
                         ' Link targets are appended to the same list after the download names, so
-                        ' lm holds both kinds of entries.
-                        lm.Items.Add(e1.GetAttribute("href"))
+                        ' values holds both kinds of entries.
+                        values.Items.Add(elem.GetAttribute("href"))
                     Next
 
                     If daily Then
-                        li = "savefrom.net/media"
-
-                        For Each item In lm.Items
-                            If item.contains(li) Then
-                                ListBox2.Items.Add(li)
+                        For Each item In values.Items
+                            If item.contains("savefrom.net/media") Then
+                                ListBox2.Items.Add("savefrom.net/media")
                             End If
                         Next
                     End If
 
-                    li2 = "googlevideo"
-
-                    For Each item In lm.Items
-                        If item.contains(li2) Or item.contains("videoplayback") Then
+                    For Each item In values.Items
+                        If item.contains("googlevideo") Or item.contains("videoplayback") Then
                             ListBox2.Items.Add(item)
                         End If
                     Next
@@ -779,7 +763,7 @@ Public Class Form1
     ''' The Recovery start is delayed until WebBrowser4 reports an "MP4" title.
     ''' </summary>
     Private Sub Timer3_Tick(sender As Object, e As EventArgs) Handles Timer3.Tick
-        If lt Then
+        If mp4PageLoaded Then
             Recovery.Start()
             Timer3.Stop()
         End If
@@ -796,7 +780,7 @@ Public Class Form1
 
                 Dim elems = WebBrowser4.Document.GetElementsByTagName("a")
                 For Each a As HtmlElement In elems
-                    Dim r = a.GetAttribute("href").ToString()
+                    Dim r = a.GetAttribute("href")
                     If r.Contains("redirect.php?video") Then
 
                         a.InvokeMember("Click")
@@ -853,7 +837,7 @@ Public Class Form1
         Try
             Dim elems = WebBrowser2.Document.GetElementsByTagName("a")
             For Each a As HtmlElement In elems
-                Dim r = a.GetAttribute("href").ToString()
+                Dim r = a.GetAttribute("href")
                 If r.Contains("/download/?lang=") Then
 
 
