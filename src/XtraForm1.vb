@@ -1,5 +1,3 @@
-Imports System
-
 Public Class XtraForm1
     ''' <summary>
     ''' Activated fires on every focus gain, so the list is cleared first and refilled from the
@@ -10,8 +8,8 @@ Public Class XtraForm1
         With ComboBoxEdit1.Properties.Items
             .BeginUpdate()
             Try
-                For Each LB As Object In ComboBox1.Items
-                    .Add(LB)
+                For Each item As Object In ComboBox1.Items
+                    .Add(item)
                 Next
             Finally
                 ' In Finally so the editor resumes drawing even if an Add throws.
@@ -68,9 +66,7 @@ Public Class XtraForm1
     ''' A title containing "HTTP" (case-sensitive) is taken as the site's failure page.
     ''' </summary>
     Private Sub WebBrowser1_DocumentCompleted(sender As Object, e As WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted
-        Dim ze As String = WebBrowser1.DocumentTitle
-        Dim zee As String = "HTTP"
-        If ze.Contains(zee) Then
+        If WebBrowser1.DocumentTitle.Contains("HTTP") Then
             MsgBox("Couldn't Generate Links, Video Deleted or invalid Url", MsgBoxStyle.Critical)
             Form1.LabelControl8.Text = ""
 
