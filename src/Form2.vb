@@ -1,5 +1,3 @@
-Imports System
-
 ''' <summary>
 ''' Loads the conversion page for the link typed in the main window, escaped into the query.
 ''' </summary>
@@ -15,7 +13,7 @@ Public Class Form2
             ' happens.
             Dim htmlCollection As HtmlElementCollection = WebBrowser1.Document.GetElementsByTagName("a")
             For Each htmlElement As HtmlElement In htmlCollection
-                Dim theHref As String = htmlElement.GetAttribute("href").ToString()
+                Dim theHref As String = htmlElement.GetAttribute("href")
                 If theHref.Contains("redirect.php?video") Then
                     htmlElement.InvokeMember("Click")
                 End If
